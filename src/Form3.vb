@@ -277,4 +277,342 @@ Partial Class Form3
         End Try
     End Sub
 
+    ' Tatouage des images
+
+    Private Sub Bouton_Go_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Bouton_Go.Click
+        If b_stop = False Then
+            ' Stop : ce qui reste dans la file est abandonné.
+            b_stop = True
+            nb_imagemagick = 0
+            ReDim tb_imagemagick(0)
+            Bouton_Go.ImageIndex = 0
+            Exit Sub
+        End If
+        Try
+            If Output_directory = Source_directory Then MsgBox(Lang_Form1(17), MsgBoxStyle.Exclamation)
+            b_stop = False
+            Bouton_Go.ImageIndex = 1
+            Dim premier As Integer = Watermark_src_index
+            Dim dernier As Integer = Watermark_src_index
+            If chk_all_images.Checked Then
+                premier = 1
+                dernier = NB_Sources
+            End If
+            pgb_all_images.Minimum = 0
+            pgb_all_images.Maximum = Math.Max(dernier - premier + 1, 1)
+            pgb_all_images.Value = 0
+            For I As Integer = premier To dernier
+                If b_stop Or I > NB_Sources Then Exit For
+                TSSL_Path.Text = Lang_Form1(26) + F_Sources(I)
+                Tatouer_Image(I)
+                ' Timer1 vide la file de cette image avant la suivante.
+                Do While nb_imagemagick > 0 And b_stop = False
+                    Application.DoEvents()
+                    System.Threading.Thread.Sleep(10)
+                Loop
+                pgb_all_images.Value = I - premier + 1
+            Next
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+        b_stop = True
+        Bouton_Go.ImageIndex = 0
+    End Sub
+
+    ''' <summary>
+    ''' Queues the ImageMagick calls for picture index of F_Sources: the logo or the text, the
+    ''' frame and the thumbnail, into Output_directory.
+    ''' </summary>
+    Private Sub Tatouer_Image(ByVal index As Integer)
+        Dim dossier As String = Output_directory
+        Dim dossier_source As String = Good_DIR(Path.GetDirectoryName(F_Sources(index)))
+        If b_fusionner_sub_directory = False And dossier_source.StartsWith(Source_directory) Then
+            dossier = Output_directory + dossier_source.Substring(Source_directory.Length)
+        End If
+        Creation_repertoire(dossier)
+        Fich_Sour = F_Sources(index)
+        Fich_Dest = dossier + Path.GetFileNameWithoutExtension(Fich_Sour) + Img_TYP_Output
+        Dim cadre As String = Frames(cmb_frame.SelectedIndex).Fichier
+        Dim C As Integer = Frames(cmb_frame.SelectedIndex).C
+        If Choix_watermark = 0 Then
+            If MODE_image = 1 Then
+                tag_image_bumpmap(F_Watermark(Watermark_tag_index), Magick_Gravity(MODE_image_gravity), Fich_Sour, Fich_Dest, POS_X, POS_Y, cadre, C)
+            Else
+                tag_image_1(F_Watermark(Watermark_tag_index), Magick_Gravity(MODE_image_gravity), Fich_Sour, Fich_Dest, POS_X, POS_Y, cadre, C)
+            End If
+        Else
+            If MODE_text = 3 Then
+                tag_image_2(Dir_Temp + DEF_TAG, Magick_Gravity(MODE_text_gravity), Fich_Sour, Fich_Dest, POS_X, POS_Y, cadre, C)
+            Else
+                tag_image_1(Dir_Temp + DEF_TAG, Magick_Gravity(MODE_text_gravity), Fich_Sour, Fich_Dest, POS_X, POS_Y, cadre, C)
+            End If
+        End If
+    End Sub
+
+    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        Timer1.Enabled = False
+        Do While nb_imagemagick > 0
+            exec_ImageMagick()
+            Application.DoEvents()
+        Loop
+        If b_stop Then Bouton_Go.ImageIndex = 0
+        Timer1.Enabled = True
+    End Sub
+
+    ' Options
+
+    Private Sub chk_watermark_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_watermark.CheckedChanged
+        If Not b_init Then b_Watermark = chk_watermark.Checked
+    End Sub
+
+    Private Sub chk_frame_watermark_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_frame_watermark.CheckedChanged
+        If Not b_init Then b_frame = chk_frame_watermark.Checked
+    End Sub
+
+    Private Sub chk_thumbnail_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_thumbnail.CheckedChanged
+        If Not b_init Then b_Thumbnail = chk_thumbnail.Checked
+    End Sub
+
+    Private Sub chk_all_images_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_all_images.CheckedChanged
+        If Not b_init Then b_All_Pictures = chk_all_images.Checked
+    End Sub
+
+    Private Sub chk_merge_dir_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_merge_dir.CheckedChanged
+        If Not b_init Then b_fusionner_sub_directory = chk_merge_dir.Checked
+    End Sub
+
+    Private Sub chk_dir_include_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_dir_include.CheckedChanged
+        If b_init Then Exit Sub
+        b_Source_sub_directory = chk_dir_include.Checked
+        Charger_Sources()
+    End Sub
+
+    Private Sub cmb_tag_image_size_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_tag_image_size.TextChanged
+        If Not b_init And IsNumeric(cmb_tag_image_size.Text) Then Tag_size = cmb_tag_image_size.Text
+    End Sub
+
+    Private Sub cmb_thumbnail_size_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_thumbnail_size.TextChanged
+        If Not b_init Then Thumbnail_size = cmb_thumbnail_size.Text
+    End Sub
+
+    Private Sub txt_Position_X_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Position_X.TextChanged
+        If Not b_init Then POS_X = Val(txt_Position_X.Text)
+    End Sub
+
+    Private Sub txt_position_Y_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_position_Y.TextChanged
+        If Not b_init Then POS_Y = Val(txt_position_Y.Text)
+    End Sub
+
+    Private Sub cmb_img_gravity_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_img_gravity.SelectedIndexChanged
+        If Not b_init Then MODE_image_gravity = cmb_img_gravity.SelectedIndex
+    End Sub
+
+    Private Sub cmb_txt_gravity_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_txt_gravity.SelectedIndexChanged
+        If Not b_init Then MODE_text_gravity = cmb_txt_gravity.SelectedIndex
+    End Sub
+
+    Private Sub cmb_choix_img_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_choix_img.SelectedIndexChanged
+        If Not b_init Then MODE_image = cmb_choix_img.SelectedIndex
+    End Sub
+
+    Private Sub cmb_choix_txt_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_choix_txt.SelectedIndexChanged
+        If Not b_init Then MODE_text = cmb_choix_txt.SelectedIndex
+    End Sub
+
+    Private Sub TC_Watermark_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TC_Watermark.SelectedIndexChanged
+        ' The Frame tab leaves the choice between logo and text as it was.
+        If Not b_init And TC_Watermark.SelectedIndex < 2 Then Choix_watermark = TC_Watermark.SelectedIndex
+    End Sub
+
+    ' Fichier > Destination et Source
+
+    Private Sub Format_Output_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles JPGToolStripMenuItem.Click, PNGToolStripMenuItem.Click, BMPToolStripMenuItem.Click, GIFToolStripMenuItem.Click
+        Img_TYP_Output = "." + LCase(CType(sender, ToolStripMenuItem).Text)
+        Cocher_Menus()
+    End Sub
+
+    Private Sub Size_Output_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OriginalToolStripMenuItem.Click, X1024ToolStripMenuItem.Click, X768ToolStripMenuItem.Click, X600ToolStripMenuItem.Click, X480ToolStripMenuItem.Click
+        If sender Is OriginalToolStripMenuItem Then
+            Output_Size = ""
+        Else
+            Output_Size = CType(sender, ToolStripMenuItem).Text
+        End If
+        Cocher_Menus()
+    End Sub
+
+    Private Sub Format_Source_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles JPGToolStripMenuItem1.Click, PNGToolStripMenuItem1.Click, BMPToolStripMenuItem1.Click, AllToolStripMenuItem.Click
+        If sender Is AllToolStripMenuItem Then
+            Img_TYP_Source = ".*"
+        Else
+            Img_TYP_Source = "." + LCase(CType(sender, ToolStripMenuItem).Text)
+        End If
+        Cocher_Menus()
+        Charger_Sources()
+    End Sub
+
+    ' Répertoires
+
+    Private Function Choisir_Repertoire(ByVal repertoire As String) As String
+        Dia.SelectedPath = repertoire
+        If Dia.ShowDialog() = Windows.Forms.DialogResult.OK Then Return Good_DIR(Dia.SelectedPath)
+        Return repertoire
+    End Function
+
+    Private Sub btn_images_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_images.Click, PicturesSourceToolStripMenuItem.Click
+        Source_directory = Choisir_Repertoire(Source_directory)
+        txt_directory_source.Text = Source_directory
+        Charger_Sources()
+    End Sub
+
+    Private Sub btn_output_directory_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_output_directory.Click, OutputPictureToolStripMenuItem.Click
+        Output_directory = Choisir_Repertoire(Output_directory)
+        txt_directory_output.Text = Output_directory
+    End Sub
+
+    Private Sub btn_Watermark_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Watermark.Click, WatermarkToolStripMenuItem.Click
+        Watermark_directory = Choisir_Repertoire(Watermark_directory)
+        txt_directory_watermark.Text = Watermark_directory
+        Charger_Watermarks()
+    End Sub
+
+    Private Sub btn_Frame_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Frame.Click
+        Frame_directory = Choisir_Repertoire(Frame_directory)
+        txt_directory_Frame.Text = Frame_directory
+        Charger_Frames()
+    End Sub
+
+    Private Sub SourceOutputToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SourceOutputToolStripMenuItem.Click
+        MsgBox(Lang_Form1(17), MsgBoxStyle.Exclamation)
+        Output_directory = Source_directory
+        txt_directory_output.Text = Output_directory
+    End Sub
+
+    ' Parcourir
+
+    Private Sub VS_Sources_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles VS_Sources.ValueChanged
+        Afficher_Source(VS_Sources.Value)
+    End Sub
+
+    Private Sub VS_Watermark_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles VS_Watermark.ValueChanged
+        Afficher_Watermark(VS_Watermark.Value)
+    End Sub
+
+    Private Sub cmb_frame_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_frame.SelectedIndexChanged
+        Choix_Frame = cmb_frame.SelectedIndex
+        If Choix_Frame >= 0 Then Afficher_Image(ptb_Frame, Frames(Choix_Frame).Fichier)
+    End Sub
+
+    ' Texte et logo
+
+    Private Sub txt_text_Watermark_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_text_Watermark.TextChanged
+        If Not b_init Then Watermark_txt = txt_text_Watermark.Text
+    End Sub
+
+    Private Sub cmb_Fonts_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_Fonts.SelectedIndexChanged
+        If Not b_init Then Select_Font = cmb_Fonts.Text
+    End Sub
+
+    Private Sub btn_text_maj_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_text_maj.Click
+        Try
+            Select Case MODE_text
+                Case 0 : Executer_ImageMagick(Sub() create_image_1(Watermark_txt))
+                Case 1 : Executer_ImageMagick(Sub() create_image_2(Watermark_txt))
+                Case 2 : Executer_ImageMagick(Sub() create_image_3(Watermark_txt))
+                Case 3
+                    ' The tag that tag_image_2 writes: the output size in pixels.
+                    Dim taille As String = Output_Size
+                    If taille = "" And ptb_image.Image IsNot Nothing Then taille = ptb_image.Image.Width & "x" & ptb_image.Image.Height
+                    Executer_ImageMagick(Sub() create_image_2(taille & " Pixels"))
+            End Select
+            Afficher_Image(ptb_Watermark_text, Dir_Temp + DEF_TAG)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub Bouton_Logo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Bouton_Logo.Click
+        Try
+            If Watermark_src_index > NB_Sources Then Exit Sub
+            Dim logo As String = Watermark_directory + Path.GetFileNameWithoutExtension(F_Sources(Watermark_src_index)) + ".png"
+            Executer_ImageMagick(Sub() create_Logo(F_Sources(Watermark_src_index), logo))
+            Charger_Watermarks()
+            VS_Watermark.Value = Math.Max(Array.IndexOf(F_Watermark, logo), 1)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    ' Menus
+
+    Private Sub EnglishToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles EnglishToolStripMenuItem1.Click
+        Lang = "en"
+        Change_Langue()
+        Afficher_Textes()
+    End Sub
+
+    Private Sub FrenchToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FrenchToolStripMenuItem1.Click
+        Lang = "fr"
+        Change_Langue()
+        Afficher_Textes()
+    End Sub
+
+    Private Sub DebugToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DebugToolStripMenuItem.Click
+        Form1.Show()
+        Form1.BringToFront()
+    End Sub
+
+    Private Sub Site_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles HelpToolStripMenuItem.Click, CheckUpdateToolStripMenuItem.Click
+        Try
+            Dim xmlf As New XMLFile()
+            xmlf.OpenFile(Fich_config)
+            Dim site As String = xmlf.GetElementValue("xml", "Site", 0)
+            xmlf.CloseFile()
+            Acces_WEB(site)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
+        MsgBox(Lang_Form3_menu(7) + vbCrLf + vbCrLf + "Watermark Magick " + My.Application.Info.Version.ToString, MsgBoxStyle.Information, Lang_Form3_menu(6))
+    End Sub
+
+    Private Sub QuitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles QuitToolStripMenuItem.Click
+        If MsgBox(Lang_Form2(16), MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then Me.Close()
+    End Sub
+
+    Private Sub Form3_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        b_stop = True
+        Sauvegarder_Configuration_Utilisateur(Fich_config)
+    End Sub
+
+    Private Sub DeleteAllToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeleteAllToolStripMenuItem.Click
+        If MsgBox(Lang_Form1(15) + " ?" + vbCrLf + Output_directory, MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then Vider_Output()
+    End Sub
+
+    Friend Sub Vider_Output()
+        Afficher_Image(ptb_image_tag, Nothing)
+        Effacer_repertorie(Output_directory)
+        Creation_repertoire(Output_directory)
+    End Sub
+
+    Private Sub btn_Rep_Destination_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Rep_Destination.Click
+        image_ouvrir(Output_directory)
+    End Sub
+
+    ' WebGalerie
+
+    Private Sub ModelsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ModelsToolStripMenuItem.Click
+        HTML_Dir = Choisir_Repertoire(HTML_Dir)
+    End Sub
+
+    Private Sub EditToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles EditToolStripMenuItem.Click
+        Form2.ShowDialog()
+    End Sub
+
+    Private Sub GenerateToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GenerateToolStripMenuItem.Click
+        Charger_Model()
+        Generate_Album_WEB()
+    End Sub
+
 End Class

@@ -782,6 +782,14 @@ Module Module1
     End Sub
 
     ''' <summary>
+    ''' A logo from a picture, with pure white (#FFFFFF) made transparent. The destination should
+    ''' be a PNG so that the transparency is kept.
+    ''' </summary>
+    Public Sub create_Logo(ByVal source As String, ByVal destination As String)
+        image_convert("""" + source + """ -transparent ""#FFFFFF"" """ + destination + """")
+    End Sub
+
+    ''' <summary>
     ''' The canvas is 80 px high and 80 px per character wide. Example: a 10-character tag gives
     ''' 800x80, and -trim later cuts it to the text. The tag is placed inside single quotes in
     ''' -draw, so it must not contain a single quote.
@@ -909,7 +917,7 @@ Module Module1
                 Destination_newsize = V1 & "x" & V2
                 ' -resize keeps the aspect ratio, so a photo whose ratio differs from the box ends
                 ' up smaller than V1xV2. -extent fills the rest of the canvas.
-                image_convert("""" + destination + """ -resize " + V1 & "x" & V2 + " -gravity center -extent " & tab(0) & "x" & tab(1) & " """ + destination + """")
+                image_convert("""" + destination + """ -resize " & V1 & "x" & V2 & " -gravity center -extent " & tab(0) & "x" & tab(1) & " """ + destination + """")
                 If b_frame = True And System.IO.File.Exists(frame) = True Then
                     Encadrer_Image(destination, Dim_source, frame, Dir_Temp + "Cadre-resize-1.png")
                 End If
@@ -1067,7 +1075,7 @@ Module Module1
                 V2 = CInt(tab(1)) - C
                 H = V2
                 Destination_newsize = V1 & "x" & V2
-                image_convert("""" + destination + """ -resize " + V1 & "x" & V2 + " -gravity center -extent " & tab(0) & "x" & tab(1) & " """ + destination + """")
+                image_convert("""" + destination + """ -resize " & V1 & "x" & V2 & " -gravity center -extent " & tab(0) & "x" & tab(1) & " """ + destination + """")
                 If b_frame = True And System.IO.File.Exists(frame) = True Then
                     Encadrer_Image(destination, Dim_source, frame, Dir_Temp + "Cadre-resize-2.png")
                 End If
@@ -1260,7 +1268,7 @@ Module Module1
             H = V2
             Encadrer_Image_newsize = V1 & "x" & V2
 
-            image_convert("""" + Source_path + """ -resize " + V1 & "x" & V2 + " -gravity center -extent " & tab(0) & "x" & tab(1) & " """ + Source_path + """")
+            image_convert("""" + Source_path + """ -resize " & V1 & "x" & V2 & " -gravity center -extent " & tab(0) & "x" & tab(1) & " """ + Source_path + """")
             ' With composite, the first file is the overlay, the second is the background, and the
             ' third is the output. Here the output overwrites Source_path.
             image_composite("-gravity center """ + fich_cadre_new_size + """ """ + Source_path + """ """ + Source_path + """")
@@ -1286,7 +1294,7 @@ Module Module1
             H = V2
             Encadrer_Image_newsize = V1 & "x" & V2
 
-            image_convert("""" + Source_path + """ -resize " + V1 & "x" & V2 + " -gravity center -extent " & tab(0) & "x" & tab(1) & " """ + Source_path + """")
+            image_convert("""" + Source_path + """ -resize " & V1 & "x" & V2 & " -gravity center -extent " & tab(0) & "x" & tab(1) & " """ + Source_path + """")
             image_composite("-gravity center """ + fich_cadre_new_size + """ """ + Source_path + """ """ + Source_path + """")
 
         Catch ex As Exception

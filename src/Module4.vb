@@ -32,7 +32,7 @@ Module Module4
     Public Sub Generate_Album_WEB()
 
         ' With On Error Resume Next a failing statement is skipped and the next one runs. A failed
-        ' copy or page still ends with the browser opening page1.
+        ' copy or page still ends with page1 opened in the browser when b_Open_browser is True.
         On Error Resume Next
 
         index_page = 0
@@ -70,7 +70,7 @@ Module Module4
             ' generation de l'Web Album.
             Generate_WebAlbum()
             ' page1 is the name given to the first thumbnail page.
-            Ouvrir_Fichier(Output_directory & "page1" & F_html_ext)
+            If b_Open_browser Then Ouvrir_Fichier(Output_directory & "page1" & F_html_ext)
 
         Else
             MsgBox(Lang_Form2(24), MsgBoxStyle.Critical)
