@@ -832,6 +832,8 @@ IMG:
             Dim fichier As String
             Dim option_recherche As SearchOption = SearchOption.TopDirectoryOnly
             Dim files() As String = System.IO.Directory.GetFiles(ipath, ext, option_recherche)
+            ' The gallery follows the names' order, which GetFiles gives only on some systems.
+            Array.Sort(files)
 
             For Each fichier In files
                 If Extention_OK(fichier) Then
