@@ -429,12 +429,26 @@ Module Module1
         Try
             Dim p As New Process
             p.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-            p.StartInfo.FileName = adresse
+            Ouvrir_Avec(p, adresse)
             p.Start()
             p.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sets p to open adresse, a URL, a file or a folder, with its default handler: the shell on
+    ''' Windows; elsewhere, where the shell does not open documents, xdg-open.
+    ''' </summary>
+    Public Sub Ouvrir_Avec(ByVal p As Process, ByVal adresse As String)
+        If car_sep = "\" Then
+            p.StartInfo.FileName = adresse
+        Else
+            p.StartInfo.UseShellExecute = False
+            p.StartInfo.FileName = "xdg-open"
+            p.StartInfo.Arguments = """" + adresse + """"
+        End If
     End Sub
 
     ' Imagemagick utilities
@@ -676,7 +690,7 @@ Module Module1
         Try
             Dim p As New Process
             p.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-            p.StartInfo.FileName = arguments
+            Ouvrir_Avec(p, arguments)
             p.Start()
             p.Close()
         Catch ex As Exception

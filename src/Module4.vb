@@ -81,10 +81,10 @@ Module Module4
     Private Sub Ouvrir_Fichier(ByVal fichier As String)
         Try
             ' Process.Start with a document path opens it in the program registered for its type,
-            ' since UseShellExecute defaults to True on .NET Framework. Close only frees the
-            ' handle and leaves the browser running.
+            ' since UseShellExecute defaults to True on .NET Framework; elsewhere Ouvrir_Avec hands
+            ' it to xdg-open. Close only frees the handle and leaves the browser running.
             Dim proc As New System.Diagnostics.Process
-            proc.StartInfo.FileName = fichier
+            Ouvrir_Avec(proc, fichier)
             proc.Start()
             proc.Close()
         Catch ex As Exception
