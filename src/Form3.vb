@@ -76,6 +76,7 @@ Partial Class Form3
         AboutToolStripMenuItem.Text = Lang_Form3_menu(6)
         CheckUpdateToolStripMenuItem.Text = Lang_Form3_menu(8)
         DireToolStripMenuItem.Text = Lang_Form3_menu(9)
+        GroupBox_Dir.Text = Lang_Form3_menu(9)
         WatermarkToolStripMenuItem.Text = Lang_Form3_menu(10)
         PicturesSourceToolStripMenuItem.Text = Lang_Form3_menu(11)
         SourceFormatToolStripMenuItem.Text = Lang_Form3_menu(11)
