@@ -141,8 +141,8 @@ Partial Class Form3
     ' Listes des images
 
     ''' <summary>
-    ''' The pictures of a folder, sorted, from index 1 (slot 0 stays empty); Img_TYP_Source filters
-    ''' them when sous_repertoires is True, i.e. for the sources.
+    ''' The pictures of a folder, sorted, from index 1 (slot 0 stays empty); filtre, an extension
+    ''' such as ".jpg" or ".*" for all, keeps only those.
     ''' </summary>
     Private Function Lister_Images(ByVal ipath As String, ByVal sous_repertoires As Boolean, ByVal filtre As String) As String()
         Dim liste As New List(Of String)
@@ -164,8 +164,7 @@ Partial Class Form3
         NB_Sources = F_Sources.Length - 1
         VS_Sources.Minimum = 1
         VS_Sources.Maximum = Math.Max(NB_Sources, 1)
-        VS_Sources.Value = 1
-        Afficher_Source(1)
+        If VS_Sources.Value = 1 Then Afficher_Source(1) Else VS_Sources.Value = 1
     End Sub
 
     Private Sub Afficher_Source(ByVal index As Integer)
@@ -184,8 +183,7 @@ Partial Class Form3
         NB_Watermark = F_Watermark.Length - 1
         VS_Watermark.Minimum = 1
         VS_Watermark.Maximum = Math.Max(NB_Watermark, 1)
-        VS_Watermark.Value = 1
-        Afficher_Watermark(1)
+        If VS_Watermark.Value = 1 Then Afficher_Watermark(1) Else VS_Watermark.Value = 1
     End Sub
 
     Private Sub Afficher_Watermark(ByVal index As Integer)
