@@ -527,10 +527,9 @@ Module Module1
                 Exit Sub
             End If
 
-            ' This check on convert.exe in Dir_Appl applies to both branches. If the file is
-            ' absent, nothing is queued or run, even though the non-Windows branch calls "convert"
-            ' by name.
-            If System.IO.File.Exists(Dir_Appl + "convert.exe") Then
+            ' Only the Windows branches call convert.exe in Dir_Appl, so only they need it there.
+            ' Elsewhere "convert" is called by name and found on the PATH.
+            If car_sep <> "\" Or System.IO.File.Exists(Dir_Appl + "convert.exe") Then
                 If bb_imagemagick = True Then
                     ' The counter is raised before the store, so queue entries start at index 1
                     ' and index 0 is never filled. exec_ImageMagick relies on this when it reads
@@ -588,7 +587,7 @@ Module Module1
             If b_stop = True Then
                 Exit Sub
             End If
-            If System.IO.File.Exists(Dir_Appl + "composite.exe") Then
+            If car_sep <> "\" Or System.IO.File.Exists(Dir_Appl + "composite.exe") Then
                 If bb_imagemagick = True Then
                     nb_imagemagick = nb_imagemagick + 1
                     ReDim Preserve tb_imagemagick(nb_imagemagick)
@@ -640,7 +639,7 @@ Module Module1
             If b_stop = True Then
                 Exit Sub
             End If
-            If System.IO.File.Exists(Dir_Appl + "mogrify.exe") Then
+            If car_sep <> "\" Or System.IO.File.Exists(Dir_Appl + "mogrify.exe") Then
                 If bb_imagemagick = True Then
                     nb_imagemagick = nb_imagemagick + 1
                     ReDim Preserve tb_imagemagick(nb_imagemagick)

@@ -14,6 +14,7 @@ Public Class TatouageTests
     Public Sub Go_writes_the_logo_watermark_with_a_frame_and_a_thumbnail()
         Sur_UI(Sub()
                    Dim f As Form3 = Monde()
+                   Dir_Appl = Nouveau_Dossier()
                    Assert.Equal(20, Frames(1).C)
                    f.chk_frame_watermark.Checked = True
                    f.chk_thumbnail.Checked = True
