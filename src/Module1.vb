@@ -1228,19 +1228,20 @@ Module Module1
 
     ''' <summary>
     ''' fin and TAB are ByRef. fin drops by one for each empty or Nothing entry found from deb to
-    ''' fin-1, and TAB is shrunk to that new upper bound. Each empty entry takes the value of the
-    ''' entry after it.
+    ''' fin-1, and TAB is shrunk to that new upper bound. The entries after an empty one, up to
+    ''' fin, move up to fill its place, keeping their order.
     ''' </summary>
     Public Sub Suppression_ligne_vide(ByVal deb As Integer, ByRef fin As Integer, ByRef TAB() As String)
         Dim I As Integer
         Dim NT As Integer
-        NT = fin
-        For I = deb To fin - 1
-            If TAB(I) = Nothing Then
-                TAB(I) = TAB(I + 1)
-                NT = NT - 1
+        NT = deb
+        For I = deb To fin
+            If TAB(I) <> Nothing Or I = fin Then
+                TAB(NT) = TAB(I)
+                NT = NT + 1
             End If
         Next
+        NT = NT - 1
         fin = NT
         ReDim Preserve TAB(NT)
     End Sub

@@ -223,9 +223,9 @@ Module Module4
             ' part(0) is the empty slot left by ReDim, so reading starts at 1. The last entry is
             ' the Nothing left by the reader.
             For i As Integer = 1 To nb_ligne
+                part_ok = False
                 If InStr(part(i), "<!-- pagename -->", CompareMethod.Text) Then
                     avant_masque = Split(part(i), "<!--")
-                    arriere_masque = Split(part(i), "-->")
 
                     ' The pagename line becomes a quoted path ending in "' ;". For page 3 this is
                     ' 'Galerie, car_sep, the gallery name, car_sep, then Page-03 or IMG-03. Format

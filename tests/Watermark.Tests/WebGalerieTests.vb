@@ -51,14 +51,25 @@ Public Class WebGalerieTests
     Public Sub A_part_file_lands_where_its_marker_stands()
         Sur_UI(Sub()
                    Galerie()
-                   File.WriteAllText(HTML_Dir + "Part1.txt", "<footer>pied</footer>")
+                   File.WriteAllText(HTML_Dir + "Part1.txt", "<script>var page = <!-- pagename -->" + vbLf + "</script>" + vbLf + "<footer>pied</footer>")
+                   File.WriteAllText(HTML_Dir + "Masque.txt", File.ReadAllText(HTML_Dir + "Masque.txt").Replace("<!-- Part1 -->", "<div><!-- Part1 --></div>"))
                    Charger_Model()
                    Generate_Album_WEB()
-                   Dim lignes() As String = File.ReadAllLines(Output_directory + "page1.html")
+                   Dim lignes() As String = File.ReadAllLines(Output_directory + "page1.html").Where(Function(l) l <> "").ToArray()
                    Dim i As Integer = Array.IndexOf(lignes, "<footer>pied</footer>")
                    Assert.True(Array.IndexOf(lignes, "</table>") < i And i < Array.IndexOf(lignes, "</body>"))
+                   Assert.Equal({"<div>", "<script>var page = 'Galerie/Vacances/Page-01' ;", "</script>", "<footer>pied</footer>", "</div>"}, lignes.Skip(i - 3).Take(5).ToArray())
                    Assert.Contains("<footer>pied</footer>", File.ReadAllText(Output_directory + "IMG8.html"))
                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Empty_lines_are_removed_and_the_lines_after_them_move_up()
+        Dim lignes() As String = {"<p>", "", Nothing, "a", "", "b", "</p>"}
+        Dim fin As Integer = 6
+        Suppression_ligne_vide(0, fin, lignes)
+        Assert.Equal(3, fin)
+        Assert.Equal({"<p>", "a", "b", "</p>"}, lignes)
     End Sub
 
     <Fact>
