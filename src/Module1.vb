@@ -497,7 +497,7 @@ Module Module1
                 ' A shell script written by StreamWriter has no execute bit. chmod 755 is needed
                 ' before it can be started directly.
                 Modifier.StartInfo.FileName = "chmod"
-                Modifier.StartInfo.Arguments = "755 " + Dir_Temp + "list_font.sh"
+                Modifier.StartInfo.Arguments = "755 """ + Dir_Temp + "list_font.sh"""
                 Modifier.Start()
                 Modifier.WaitForExit()
                 Modifier.Close()
@@ -764,8 +764,8 @@ Module Module1
     ''' twice gives the same result. Callers append names directly, as in exedir + "App".
     ''' </summary>
     Public Function Good_DIR(ByVal ipath As String) As String
-        Microsoft.VisualBasic.Replace(ipath, "\", car_sep)
-        Microsoft.VisualBasic.Replace(ipath, "/", car_sep)
+        ipath = ipath.Replace("\", car_sep)
+        ipath = ipath.Replace("/", car_sep)
         If ipath.EndsWith(car_sep) = False Then
             Return ipath + car_sep
         Else
@@ -1205,6 +1205,7 @@ Module Module1
             ' The new Bitmap starts fully transparent, so the frame's own transparency is kept
             ' after stretching.
             MaGraphics.DrawImage(Image0, 0, 0, L, H)
+            MaGraphics.Dispose()
 
             Form4.PictureBox2.Left = 5
             Form4.PictureBox2.Top = 5
@@ -1215,6 +1216,7 @@ Module Module1
 
             Form4.PictureBox2.Image.Save(FichierDestination, System.Drawing.Imaging.ImageFormat.Png)
 
+            Image0.Dispose()
             Image0 = Nothing
             Image2 = Nothing
 

@@ -36,11 +36,12 @@ Module Module2
                     oList.Add(.ReadLine())
                 Loop
             End With
-            objReader.Close()
 
         Catch err As Exception
             ' On a read error the lines collected so far are still returned.
             MsgBox(err.Message)
+        Finally
+            If objReader IsNot Nothing Then objReader.Close()
         End Try
 
         Return oList

@@ -184,7 +184,7 @@ Module Module3
         Dim tbdeb() As String
         Dim xmlf As XMLFile
 
-        ' Any exception ends the save without a message, so the file may not be written.
+        ' Any exception ends the save with its message, so the file may not be written.
         Try
             xmlf = New XMLFile()
 
@@ -273,7 +273,7 @@ Module Module3
             xmlf = Nothing
 
         Catch err As Exception
-
+            MsgBox(err.Message)
         End Try
 
     End Sub

@@ -159,7 +159,7 @@ Module Module4
         Dim fichier As String
 
         ' Il faut lles miniatures sont differentes de 0 !
-        If NB_Sources_WebGalerie >= nb_thumbnail Then
+        If nb_thumbnail > 0 And NB_Sources_WebGalerie >= nb_thumbnail Then
             ' Nombre de pages
             NB_pages = Fix(NB_Sources_WebGalerie / nb_thumbnail)
             ' Arrondir le nombre de photos par pages
@@ -317,6 +317,8 @@ IMG:
                 End If
             Next
 
+            ' The text after the WebGalerie marker closes the block.
+            Ajouter_ligne_html(arriere_masque(1))
             Ajouter_webgalerie_html = True
         End If
     End Function
@@ -632,7 +634,12 @@ IMG:
                             avant_lien = Split(texte_lien, "<!-- page2")
                             arriere_lien = Split(texte_lien, "page2 -->")
 
-                            texte_lien = avant_lien(0) & Chr(34) & "IMG" & index + 1 & F_html_ext & Chr(34) & arriere_lien(1)
+                            ' With a single picture, both the previous and next links point to IMG1.
+                            If NB_Sources_WebGalerie > 1 Then
+                                texte_lien = avant_lien(0) & Chr(34) & "IMG" & index + 1 & F_html_ext & Chr(34) & arriere_lien(1)
+                            Else
+                                texte_lien = avant_lien(0) & Chr(34) & "IMG1" & F_html_ext & Chr(34) & arriere_lien(1)
+                            End If
                         End If
                     End If
                 End If
@@ -673,7 +680,7 @@ IMG:
             End If
         End If
 
-        If index = NB_Sources_WebGalerie Then
+        If index = NB_Sources_WebGalerie And index > 1 Then
             If InStr(WebPicture(j), "<!-- page1 -->", CompareMethod.Text) Then
                 avant_lien = Split(WebPicture(j), "<!-- page1")
                 arriere_lien = Split(WebPicture(j), "page1 -->")
