@@ -24,7 +24,7 @@ Module Module2
     Public Function ReadByLine(ByVal path As String) As ArrayList
 
         Dim oList As New ArrayList
-        Dim objReader As StreamReader
+        Dim objReader As StreamReader = Nothing
 
         Try
             objReader = New StreamReader(path, System.Text.Encoding.Default)
