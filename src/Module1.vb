@@ -896,7 +896,6 @@ Module Module1
             Dim Dim_destination As String
             Dim TAG_newsize As String
             Dim TAG_new As String
-            Dim Destination_newsize As String
             Dim tab() As String
             Dim V1, V2 As Integer
 
@@ -927,7 +926,6 @@ Module Module1
                 L = V1
                 V2 = CInt(tab(1)) - C
                 H = V2
-                Destination_newsize = V1 & "x" & V2
                 ' -resize keeps the aspect ratio, so a photo whose ratio differs from the box ends
                 ' up smaller than V1xV2. -extent fills the rest of the canvas.
                 image_convert("""" + destination + """ -resize " & V1 & "x" & V2 & " -gravity center -extent " & tab(0) & "x" & tab(1) & " """ + destination + """")
@@ -1065,7 +1063,6 @@ Module Module1
             Dim Dim_destination As String
             Dim TAG_newsize As String
             Dim TAG_new As String
-            Dim Destination_newsize As String
             Dim tab() As String
             Dim V1, V2 As Integer
 
@@ -1087,7 +1084,6 @@ Module Module1
                 L = V1
                 V2 = CInt(tab(1)) - C
                 H = V2
-                Destination_newsize = V1 & "x" & V2
                 image_convert("""" + destination + """ -resize " & V1 & "x" & V2 & " -gravity center -extent " & tab(0) & "x" & tab(1) & " """ + destination + """")
                 If b_frame = True And System.IO.File.Exists(frame) = True Then
                     Encadrer_Image(destination, Dim_source, frame, Dir_Temp + "Cadre-resize-2.png")
@@ -1269,9 +1265,6 @@ Module Module1
     ''' </summary>
     Private Sub Encadrer_Image(ByVal Source_path As String, ByVal Image_Size As String, ByVal cadre As String, ByVal fich_cadre_new_size As String)
 
-        Dim H, L As Integer
-        Dim Encadrer_Image_newsize As String
-
         Try
 
             Redimentionner_Cadre(cadre, Image_Size, fich_cadre_new_size)
@@ -1279,10 +1272,7 @@ Module Module1
             Dim V1, V2 As Integer
             tab = Split(Image_Size, "x")
             V1 = tab(0)
-            L = V1
             V2 = tab(1)
-            H = V2
-            Encadrer_Image_newsize = V1 & "x" & V2
 
             image_convert("""" + Source_path + """ -resize " & V1 & "x" & V2 & " -gravity center -extent " & tab(0) & "x" & tab(1) & " """ + Source_path + """")
             ' With composite, the first file is the overlay, the second is the background, and the
@@ -1296,19 +1286,13 @@ Module Module1
 
     Private Sub Encadrer_Image_thumbnail(ByVal Source_path As String, ByVal Image_Size As String, ByVal cadre As String, ByVal fich_cadre_new_size As String)
 
-        Dim H, L As Integer
-        Dim Encadrer_Image_newsize As String
-
         Try
             Redimentionner_Cadre(cadre, Image_Size, fich_cadre_new_size)
             Dim tab() As String
             Dim V1, V2 As Integer
             tab = Split(Image_Size, "x")
             V1 = tab(0)
-            L = V1
             V2 = tab(1)
-            H = V2
-            Encadrer_Image_newsize = V1 & "x" & V2
 
             image_convert("""" + Source_path + """ -resize " & V1 & "x" & V2 & " -gravity center -extent " & tab(0) & "x" & tab(1) & " """ + Source_path + """")
             image_composite("-gravity center """ + fich_cadre_new_size + """ """ + Source_path + """ """ + Source_path + """")
