@@ -331,8 +331,8 @@ Partial Class Form3
         Creation_repertoire(dossier)
         Fich_Sour = F_Sources(index)
         Fich_Dest = dossier + Path.GetFileNameWithoutExtension(Fich_Sour) + Img_TYP_Output
-        Dim cadre As String = Frames(cmb_frame.SelectedIndex).Fichier
-        Dim C As Integer = Frames(cmb_frame.SelectedIndex).C
+        Dim cadre As String = Frames(Choix_Frame).Fichier
+        Dim C As Integer = Frames(Choix_Frame).C
         If Choix_watermark = 0 Then
             If MODE_image = 1 Then
                 tag_image_bumpmap(F_Watermark(Watermark_tag_index), Magick_Gravity(MODE_image_gravity), Fich_Sour, Fich_Dest, POS_X, POS_Y, cadre, C)

@@ -968,11 +968,11 @@ Module Module1
                 image_composite("""" + TAG_new + """ -gravity " + Gravity + " -geometry +" + pos_X + "+" + pos_Y + " """ + destination + """ """ + destination + """")
             End If
             If b_Thumbnail = True Then
-                ' Frames(Form3.cmb_frame.SelectedIndex) is read even when framing is off. With no
+                ' Frames(Choix_Frame) is read even when framing is off. With no
                 ' frame selected (index -1), the lookup throws and the Catch reports it. Example
                 ' path: "C:\out\a.png" gives "C:\out\thumbnail\a.jpg" when Img_TYP_Output is
                 ' ".jpg".
-                create_thumbnail(Thumbnail_size, destination, Good_DIR(System.IO.Path.GetDirectoryName(destination)) + "thumbnail" + car_sep + System.IO.Path.GetFileNameWithoutExtension(destination) + Img_TYP_Output, Frames(Form3.cmb_frame.SelectedIndex).Fichier, Frames(Form3.cmb_frame.SelectedIndex).C)
+                create_thumbnail(Thumbnail_size, destination, Good_DIR(System.IO.Path.GetDirectoryName(destination)) + "thumbnail" + car_sep + System.IO.Path.GetFileNameWithoutExtension(destination) + Img_TYP_Output, Frames(Choix_Frame).Fichier, Frames(Choix_Frame).C)
             End If
 
         Catch ex As Exception
@@ -1049,7 +1049,7 @@ Module Module1
                 image_composite("""" + TAG_new + """ -compose bumpmap -gravity " + Gravity + " -geometry +" + pos_X + "+" + pos_Y + " """ + destination + """ """ + destination + """")
             End If
             If b_Thumbnail = True Then
-                create_thumbnail(Thumbnail_size, destination, Good_DIR(System.IO.Path.GetDirectoryName(destination)) + "thumbnail" + car_sep + System.IO.Path.GetFileNameWithoutExtension(destination) + Img_TYP_Output, Frames(Form3.cmb_frame.SelectedIndex).Fichier, Frames(Form3.cmb_frame.SelectedIndex).C)
+                create_thumbnail(Thumbnail_size, destination, Good_DIR(System.IO.Path.GetDirectoryName(destination)) + "thumbnail" + car_sep + System.IO.Path.GetFileNameWithoutExtension(destination) + Img_TYP_Output, Frames(Choix_Frame).Fichier, Frames(Choix_Frame).C)
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -1120,7 +1120,7 @@ Module Module1
                 image_composite("""" + TAG_new + """ -gravity " + Gravity + " -geometry +" + pos_X + "+" + pos_Y + " """ + destination + """ """ + destination + """")
             End If
             If b_Thumbnail = True Then
-                create_thumbnail(Thumbnail_size, destination, Good_DIR(System.IO.Path.GetDirectoryName(destination)) + "thumbnail" + car_sep + System.IO.Path.GetFileNameWithoutExtension(destination) + Img_TYP_Output, Frames(Form3.cmb_frame.SelectedIndex).Fichier, Frames(Form3.cmb_frame.SelectedIndex).C)
+                create_thumbnail(Thumbnail_size, destination, Good_DIR(System.IO.Path.GetDirectoryName(destination)) + "thumbnail" + car_sep + System.IO.Path.GetFileNameWithoutExtension(destination) + Img_TYP_Output, Frames(Choix_Frame).Fichier, Frames(Choix_Frame).C)
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
